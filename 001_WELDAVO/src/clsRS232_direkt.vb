@@ -9,6 +9,8 @@ Public Class clsRS232_direkt
         Deviation = 2
         Overvoltage = 4
         Overtemperature = 8
+        ' Not produced by any OST reading, whose flags range from 0 to 15.
+        CTS = 16
     End Enum
 
     Public Enum ConnectionStatusEnum

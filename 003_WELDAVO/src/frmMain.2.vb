@@ -277,12 +277,12 @@ Partial Public Class frmMain
         'hier wird die Statusmedung interpretiert
 
         'Status OK
-        If e.ErrorNumber = clsRS232.ErrorStatusEventArgs.ErrorStatusEnum.StatusOK Then
+        If e.ErrorNumber = clsRS232.ErrorStatusEventArgs.ErrorStatusEnum.NoError Then
             ToolStripStatusLabel4.Image = My.Resources.green
             ToolStripStatusLabel4.Text = My.Resources.Messages.StatusOK
         End If
         'Status undefined
-        If e.ErrorNumber = clsRS232.ErrorStatusEventArgs.ErrorStatusEnum.Unknown Then
+        If e.ErrorNumber = clsRS232.ErrorStatusEventArgs.ErrorStatusEnum.Indeterminate Then
             ToolStripStatusLabel4.Image = My.Resources.yellow
             ToolStripStatusLabel4.Text = My.Resources.Messages.StatusUndef
         End If
@@ -410,7 +410,7 @@ Partial Public Class frmMain
         If IsStarted AndAlso ((clsDosierung.Modus = Förderung) Or (clsDosierung.Modus = Potentiometer)) Then
             'Laufzeit aktualisieren
             'nur bei Volumenstrom- und Drehzahlmodus
-            lblLaufzeit.Text = Format(New Date((Now - laufzeit).Ticks), "HH:mm:ss.f")
+            lblLaufzeit.Text = Strings.Format(New Date((Now - laufzeit).Ticks), "HH:mm:ss.f")
         End If
 
         If e.Index = 0 Then
@@ -487,7 +487,7 @@ Partial Public Class frmMain
             rs232Check.BefehlSenden("SOR0")  'fehlerfreie Übertragung wird frühzeitig abgefragt, ENX besitzt interne Abfrage
             rs232Check.BefehlSenden("EN")
 
-            If rs232Check.ConnectionStatus = clsRS232_direkt.ConnectionStatusEnum.Verbunden Then
+            If rs232Check.ConnectionStatus = clsRS232_direkt.ConnectionStatusEnum.Connected Then
                 ' An empty answer to OST is treated as a controller that is not supported.
                 FunktionsErgebnis = IIf(rs232Check.AntwortLesen("OST") <> "", StatusCheckEnum.Verbunden, StatusCheckEnum.NichtUnterstützt)
             Else

@@ -6,7 +6,7 @@ Partial Public Class frmMain
     Private Sub StartFörderung()
 
         ' Without a connection the start is abandoned and Button1 is enabled again for a new try.
-        If RS232.ConnectionStatus = clsRS232.ConnectionStatusEventArgs.ConnectionStatusEnum.NotConnected Then
+        If RS232.ConnectionStatus = clsRS232.ConnectionStatusEventArgs.ConnectionStatusEnum.Disconnected Then
             'Keine Verbindung zur Pumpensteuerung
             Button1.Enabled = True
             IsStarted = False

@@ -310,7 +310,7 @@ Partial Public Class frmMain
 
     Private Sub SaveAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveAsToolStripMenuItem.Click
         ' Saving is only allowed while the controller connection is reported OK.
-        If RS232.ConnectionStatus <> clsRS232.ConnectionStatusEventArgs.ConnectionStatusEnum.connection_ok Then
+        If RS232.ConnectionStatus <> clsRS232.ConnectionStatusEventArgs.ConnectionStatusEnum.Connected Then
             MsgBox(My.Resources.Messages.KeineVerbindungZurSteuerung, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, My.Resources.Messages.Fehler)
             Exit Sub
         End If
@@ -319,7 +319,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub SaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveToolStripMenuItem.Click
-        If RS232.ConnectionStatus <> clsRS232.ConnectionStatusEventArgs.ConnectionStatusEnum.connection_ok Then
+        If RS232.ConnectionStatus <> clsRS232.ConnectionStatusEventArgs.ConnectionStatusEnum.Connected Then
             MsgBox(My.Resources.Messages.KeineVerbindungZurSteuerung, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, My.Resources.Messages.Fehler)
             Exit Sub
         End If
@@ -329,7 +329,7 @@ Partial Public Class frmMain
 
     Private Sub OpenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenToolStripMenuItem.Click
         ' Loading is guarded the same way, because a loaded file changes pump and port settings.
-        If RS232.ConnectionStatus <> clsRS232.ConnectionStatusEventArgs.ConnectionStatusEnum.connection_ok Then
+        If RS232.ConnectionStatus <> clsRS232.ConnectionStatusEventArgs.ConnectionStatusEnum.Connected Then
             MsgBox(My.Resources.Messages.KeineVerbindungZurSteuerung, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, My.Resources.Messages.Fehler)
             Exit Sub
         End If

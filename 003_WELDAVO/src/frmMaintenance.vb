@@ -194,7 +194,7 @@ Public Class frmMaintenance
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
-        If RS232.ConnectionStatus <> clsRS232_direkt.ConnectionStatusEnum.Verbunden Then
+        If RS232.ConnectionStatus <> clsRS232_direkt.ConnectionStatusEnum.Connected Then
             MsgBox(My.Resources.Messages.KeineVerbindungZurSteuerung, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Resources.Messages.Fehler)
         Else
             ListBox1.Items.Clear()
@@ -271,7 +271,7 @@ Public Class frmMaintenance
     ''' the state machine to stoppen.
     ''' </summary>
     Private Sub Button6_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Button6.MouseDown
-        If RS232.ConnectionStatus <> clsRS232_direkt.ConnectionStatusEnum.Verbunden Then
+        If RS232.ConnectionStatus <> clsRS232_direkt.ConnectionStatusEnum.Connected Then
             MsgBox(My.Resources.Messages.KeineVerbindungZurSteuerung, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Resources.Messages.Fehler)
         Else
             ReStartStatus = ReStartEnum.zurücksetzen
@@ -526,7 +526,7 @@ Public Class frmMaintenance
     ''' Timer3 is not yet running, so once per disconnect.
     ''' </summary>
     Private Function GetConnectionStatus() As Boolean
-        If RS232.ConnectionStatus = clsRS232_direkt.ConnectionStatusEnum.Verbunden Then
+        If RS232.ConnectionStatus = clsRS232_direkt.ConnectionStatusEnum.Connected Then
             ' A restored connection stops the polling so the next loss shows the message again.
             Timer3.Stop()
             ToolStripStatusLabel2.Text = My.Resources.Text.Verbunden
@@ -550,12 +550,12 @@ Public Class frmMaintenance
     Private Function GetErrorStatus() As Boolean
         Dim ES As clsRS232_direkt.ErrorStatusEnum = RS232.ErrorStatus
         Select Case ES
-            Case clsRS232_direkt.ErrorStatusEnum.kein_Fehler
+            Case clsRS232_direkt.ErrorStatusEnum.NoError
                 ToolStripStatusLabel4.Image = My.Resources.green
                 ToolStripStatusLabel4.Text = My.Resources.Messages.StatusOK
                 GetErrorStatus = True
             ' Undetermined and CTS return True as well, so only the bit errors below return False.
-            Case clsRS232_direkt.ErrorStatusEnum.Unbestimmt, clsRS232_direkt.ErrorStatusEnum.CTS
+            Case clsRS232_direkt.ErrorStatusEnum.Indeterminate, clsRS232_direkt.ErrorStatusEnum.CTS
                 ToolStripStatusLabel4.Image = My.Resources.yellow
                 ToolStripStatusLabel4.Text = My.Resources.Messages.StatusUndef
                 GetErrorStatus = True
@@ -585,11 +585,11 @@ Public Class frmMaintenance
 
     Private Sub RS232_PositionReached(sender As Object, e As clsRS232_direkt.PositionStatusEventArgs) Handles RS232.PositionReached
         Timer1.Stop()
-        ' A status that is neither erreicht nor läuft adds an empty line.
+        ' A status that is neither P nor V adds an empty line.
         Dim _lvi As New ListViewItem
-        If e.PositionStatus = clsRS232_direkt.PositionStatusEventArgs.PositionStatusEnum.erreicht Then
+        If e.PositionStatus = clsRS232_direkt.PositionStatusEventArgs.PositionStatusEnum.P Then
             _lvi = New ListViewItem("< P")
-        ElseIf e.PositionStatus = clsRS232_direkt.PositionStatusEventArgs.PositionStatusEnum.läuft Then
+        ElseIf e.PositionStatus = clsRS232_direkt.PositionStatusEventArgs.PositionStatusEnum.V Then
             _lvi = New ListViewItem("< V")
         End If
         ListView1.Items.Add(_lvi)
