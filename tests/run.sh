@@ -3,9 +3,11 @@
 set -euo pipefail
 cd "$(dirname "$0")/.."
 dotnet build tests/WELDAVO.Tests.vbproj -nologo -v q
+# The controller stand-in, and the shim that lets Mono open its pty as a serial port.
+bash stubs/start.sh --build
 out=$(mktemp)
 set +e
-MONO_IOMAP=all xvfb-run -a mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe \
+MONO_IOMAP=all xvfb-run -a env LD_PRELOAD="$PWD/stubs/bin/ptyshim.so" mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe \
     tests/bin/Debug/net48/WELDAVO.Tests.dll -noshadow -parallel none 2>&1 | tee "$out"
 rc=${PIPESTATUS[0]}
 set -e

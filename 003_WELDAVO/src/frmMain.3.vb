@@ -147,6 +147,7 @@ Partial Public Class frmMain
         If clsParameter.ShowExtendedSettings Then
             LinkLabel1.Image = My.Resources.nach_unten
             GrpMotorParameter.Visible = True
+            GrpExternalOutput.Visible = True
             ' The window grows by the group height so the motor settings fit below the existing
             ' controls.
             Me.Height += GrpMotorParameter.Height
