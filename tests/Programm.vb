@@ -15,7 +15,12 @@ Public Module Programm
         UI.Answer(Of frmPumpselect)(Sub(f) f.btnOK.PerformClick())
         Dim hauptfenster As frmMain = MyProject.Forms.frmMain
         hauptfenster.Show()
-        UI.WaitFor(Function() hauptfenster.ToolStripStatusLabel2.Text = Resources.Text.Verbunden, "the connection")
+        Try
+            UI.WaitFor(Function() hauptfenster.ToolStripStatusLabel2.Text = Resources.Text.Verbunden, "the connection")
+        Catch
+            hauptfenster.Close()
+            Throw
+        End Try
         Return hauptfenster
     End Function
 End Module

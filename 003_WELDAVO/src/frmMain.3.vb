@@ -373,6 +373,7 @@ Partial Public Class frmMain
             Button1.Enabled = True
             Exit Sub
         End If
+        clsDosierung.Endlos = ChkEndlos1.Checked
         If Not clsDosierung.Endlos Then
             If _
                 Integer.TryParse(TxtWiederholungen.Text, AnzahlBM) Then
@@ -464,7 +465,6 @@ Partial Public Class frmMain
         End If
 
 
-        clsDosierung.Endlos = ChkEndlos1.Checked
         ' CLng rounds to the nearest whole number, with halves going to the even one. So a pause
         ' of 30.5 ms becomes 30 and 31.5 becomes 32.
         clsDosierung.Pause = CLng(Dosierpause)

@@ -58,7 +58,7 @@ Partial Public Class frmMain
                 ' interval a Timers.Timer accepts.
                 If LaufzeitMs > 2145600000 Then
                     IsStarted = False
-                    MsgBox(My.Resources.Messages.ÜberschreitungMaxZeit & 2145600000 & " " & My.Resources.Text.Std & ".",
+                    MsgBox(My.Resources.Messages.ÜberschreitungMaxZeit & 596 & " " & My.Resources.Text.Std & ".",
                        MsgBoxStyle.Exclamation, My.Resources.Messages.Fehler)
                     TxtDauer.Focus()
                     Button1.Enabled = True
@@ -127,6 +127,8 @@ Partial Public Class frmMain
         StopPending = False
         IsStarted = True
         Button1.Enabled = False
+        ' Anzahl 0 marks a run not begun yet, so that Start sets it up.
+        clsDosierung.Anzahl = 0
         ' These settings are stored before branching because timer_Elapsed reads them later to
         ' choose how the run is stopped.
         My.Settings.DigitalOutput = chkDigitalOutput.Checked
@@ -157,7 +159,9 @@ Partial Public Class frmMain
         If ToolStripButton1.Checked Then
             'Mode Dosierung
             clsDosierung.Modus = clsDosierung.EnumModus.Dosierung
-            StartDosierung()
+            ' A start within a begun run (the "t" of an external start for each further cycle)
+            ' doses the next cycle instead of beginning the run again.
+            If clsDosierung.Anzahl > 0 Then Dosierung() Else StartDosierung()
         End If
 
         If ToolStripButton2.Checked Then
