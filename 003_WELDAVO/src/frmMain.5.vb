@@ -126,14 +126,14 @@ Partial Public Class frmMain
         Dim res As DialogResult = OpenFileDialog1.ShowDialog()
         Select Case res
             Case System.Windows.Forms.DialogResult.OK
-                FileName = Me.OpenFileDialog1.FileName
                 ' A missing or malformed file throws here, and the exception is not caught in this
                 ' function.
-                FileReader.Load(FileName)
+                FileReader.Load(Me.OpenFileDialog1.FileName)
                 ' A well-formed file with another root element is rejected without a message.
                 If FileReader("mzr-Datei") Is Nothing Then
                     Return False
                 End If
+                FileName = Me.OpenFileDialog1.FileName
 
                 ' Sections are read by position, not by name: Pumpe, Medium, Einstellungen,
                 ' Dosierung, Förderung, Motor. This is the order Speichern writes them in. Any
@@ -158,7 +158,7 @@ Partial Public Class frmMain
                 Einschalten = Einschalten.NextSibling
 
                 clsParameter.ComPort = Einschalten("COM-Port").InnerText
-                clsParameter.DigitalOutput = Einschalten("Digitalausgang").InnerText
+                chkDigitalOutput.Checked = Einschalten("Digitalausgang").InnerText
                 clsParameter.ShowExtendedSettings = Einschalten("ErweiterteEinstellungen").InnerText
 
                 ' The stored Modus picks the toolbar button by name. If no item has that name,
@@ -190,12 +190,12 @@ Partial Public Class frmMain
 
                 Einschalten = Einschalten.NextSibling
 
+                SetzeParameter()
+
                 TxtDrehzahl.Text = Einschalten("SP").InnerText
                 TxtBeschleunigung.Text = Einschalten("AC").InnerText
                 TxtDauerstrom.Text = Einschalten("LCC").InnerText
                 TxtSpitzenstrom.Text = Einschalten("LPC").InnerText
-
-                SetzeParameter()
 
                 Me.Text = My.Resources.Text.Titel & " - [" & FileIO.FileSystem.GetFileInfo(FileName).Name & "]"
 
@@ -249,7 +249,7 @@ Partial Public Class frmMain
 
             mywriter.WriteStartElement("Einstellungen")
             mywriter.WriteElementString("COM-Port", clsParameter.ComPort)
-            mywriter.WriteElementString("Digitalausgang", clsParameter.DigitalOutput)
+            mywriter.WriteElementString("Digitalausgang", chkDigitalOutput.Checked)
             mywriter.WriteElementString("ErweiterteEinstellungen", clsParameter.ShowExtendedSettings)
             ' CInt(True) is -1 in VB, so a checked ToolStripButton1 stores 1 and an unchecked one
             ' stores 2. Öffnen turns this into the button name "ToolstripButton1" or
