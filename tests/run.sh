@@ -7,12 +7,14 @@ dotnet build tests/WELDAVO.Tests.vbproj -nologo -v q
 bash stubs/start.sh --build
 out=$(mktemp)
 set +e
-MONO_IOMAP=all xvfb-run -a env LD_PRELOAD="$PWD/stubs/bin/ptyshim.so" mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe \
-    tests/bin/Debug/net48/WELDAVO.Tests.dll -noshadow -parallel none 2>&1 | tee "$out"
+# A home of its own, so that the settings the tests save start from none.
+home=$(mktemp -d)
+MONO_IOMAP=all HOME=$home xvfb-run -a env LD_PRELOAD="$PWD/stubs/bin/ptyshim.so" mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe \
+    tests/bin/Debug/net48/WELDAVO.Tests.dll -noshadow -parallel none ${TESTS_FILTER:-} 2>&1 | tee "$out"
 rc=${PIPESTATUS[0]}
 set -e
 # The summary line as "N passed, N failed".
 sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\), Skipped: \([0-9]*\).*/\1 \2 \3 \4/p' "$out" |
     awk '{print $1-$2-$3-$4 " passed, " $2+$3 " failed"}'
-rm -f "$out"
+rm -rf "$out" "$home"
 exit $rc
