@@ -327,8 +327,9 @@ Public Class frmMaintenance
                 RS232.BefehlSenden("V0")
         End Select
         Dim OST As String = RS232.AntwortLesen("OST")
-        ' When bit 4 of OST is set the next tick runs zurücksetzen instead of the next step.
-        If CheckBit(OST.Trim, 4) Then
+        ' When bit 4 of OST is set the next tick runs zurücksetzen instead of the next step; after
+        ' the release (stoppen) it stops all the same.
+        If CheckBit(OST.Trim, 4) And ReStartStatus <> ReStartEnum.stoppen Then
             ReStartStatus = ReStartEnum.zurücksetzen
         Else
             Select Case ReStartStatus
