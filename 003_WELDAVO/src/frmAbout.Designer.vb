@@ -27,7 +27,6 @@ Partial Class frmAbout
         'LblTitel
         '
         Me.LblTitel.AutoSize = True
-        Me.LblTitel.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold)
         Me.LblTitel.Location = New System.Drawing.Point(20, 20)
         Me.LblTitel.Name = "LblTitel"
         '
