@@ -59,4 +59,41 @@ Public Class LiveStatusTests
                    End Sub)
         End Using
     End Sub
+
+    ''' <summary>A subscriber on the UI thread, as a form is: clsRS232 queues each call to it.</summary>
+    Private Class Empfänger
+        Inherits Control
+        Public ReadOnly Werte As New List(Of clsRS232.TraceEventArgs)
+        Public Sub Trace(ByVal sender As Object, ByVal e As clsRS232.TraceEventArgs)
+            Werte.Add(e)
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub QueuedTraceValuesKeepTheirOwnArgsAndALineEndingInCrIsAPositionMessage()
+        Using standIn As New StandIn
+            UI.Run(Sub()
+                       Dim hauptfenster As frmMain = Programm.Starten(standIn)
+                       Dim empfänger As New Empfänger
+                       Try
+                           Assert.NotEqual(IntPtr.Zero, empfänger.Handle)
+                           AddHandler hauptfenster.RS232.TraceDataReceived, AddressOf empfänger.Trace
+                           ' Values polled every 50 ms wait while the UI thread is busy.
+                           Threading.Thread.Sleep(500)
+                           UI.Pause(200)
+                           Assert.True(empfänger.Werte.Count >= 4, "values queued")
+                           Assert.Equal(empfänger.Werte.Count, empfänger.Werte.Distinct.Count)
+
+                           Dim positionen As New List(Of clsRS232.PositionStatusEventArgs.PositionStatusEnum)
+                           AddHandler hauptfenster.RS232.PositionReached, Sub(sender, e) positionen.Add(e.PositionStatus)
+                           standIn.Schreiben("v" & vbCr & vbCrLf)
+                           UI.WaitFor(Function() positionen.Count = 1, "the position message")
+                           Assert.Equal(clsRS232.PositionStatusEventArgs.PositionStatusEnum.V, positionen(0))
+                       Finally
+                           hauptfenster.Close()
+                           empfänger.Dispose()
+                       End Try
+                   End Sub)
+        End Using
+    End Sub
 End Class

@@ -77,6 +77,14 @@ Public Class StandIn
         _controller.StandardInput.WriteLine(operatorCommand)
     End Sub
 
+    ''' <summary>Writes on the line as the controller would, byte for byte (e.g. "v" &amp; vbCr &amp; vbCrLf).</summary>
+    Public Sub Schreiben(zeile As String)
+        Dim bytes As Byte() = System.Text.Encoding.ASCII.GetBytes(zeile)
+        Using leitung As New FileStream(_end, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
+            leitung.Write(bytes, 0, bytes.Length)
+        End Using
+    End Sub
+
     ''' <summary>The commands the stand-in received so far, in order, as sent (e.g. "LR2000").</summary>
     Public ReadOnly Property Commands As String()
         Get

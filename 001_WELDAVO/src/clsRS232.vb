@@ -300,7 +300,9 @@ Public Class clsRS232
         'ERGEBNIS:      Bool (erfolgreich = True)
 
         Try
-            ' Assigning to the WithEvents field moves the DataReceived handler to the new port.
+            ' A port still open is released first. Assigning to the WithEvents field moves the
+            ' DataReceived handler to the new port.
+            SerialPort1.Dispose()
             SerialPort1 = New SerialPort
             SerialPort1.PortName = COM
             SerialPort1.ReadTimeout = 200
@@ -312,8 +314,8 @@ Public Class clsRS232
                 Me.BefehlSenden("EN")
                 Me.BefehlSenden("SOR0")
                 Me.BefehlSenden("ANSW1")
-                ' Polling starts at the 1 s interval as soon as the port is open, even before
-                ' StartMonitoring.
+                ' Polling starts at the 1 s interval as soon as the port is open; without
+                ' StartMonitoring it stops at the first command, reply or timeout.
                 Me.TraceTimer.Enabled = True
                 Return True
             End If
@@ -434,9 +436,10 @@ Public Class clsRS232
         'RÜCKGABE       –
 
         Me.TraceTimer.Stop()
-        ' Fast polling applies only while both tracing and monitoring are on.
+        ' Fast polling applies only while both tracing and monitoring are on. After
+        ' StopMonitoring, polling stays off until StartMonitoring.
         Me.FastMonitoring = DoTrace And _Monitoring
-        Me.TraceTimer.Start()
+        If _Monitoring Then Me.TraceTimer.Start()
 
     End Sub
 
@@ -587,7 +590,7 @@ Public Class clsRS232
                     ' queue.
                     Do While SerialPort1.BytesToRead > 0
                         DataRow = SerialPort1.ReadLine
-                        DataRow.Trim(ControlChars.Cr)
+                        DataRow = DataRow.Trim(ControlChars.Cr)
                         ' Position messages arrive without a request and do not consume a queue
                         ' tag. They are matched regardless of case.
                         If DataRow.ToLower = "p" Then
@@ -619,6 +622,7 @@ Public Class clsRS232
                                         ' 48 gives 48 And 240 = 48, shifted right by 4 = 3, which
                                         ' is CurrentLimit plus Deviation. A non-numeric reply
                                         ' throws and is handled by the catch below.
+                                        _ErrorData = New ErrorStatusEventArgs
                                         _ErrorData.ErrorNumber = GetBits(DataRow, 4, 7)
                                         If (_ErrorData.ErrorNumber <> _ErrorStatus) Then
                                             _ErrorStatus = _ErrorData.ErrorNumber
@@ -627,6 +631,9 @@ Public Class clsRS232
                                     End If
                                 Case DataTypeEnum.Trace1, DataTypeEnum.Trace2
                                     If DoTrace Then
+                                        ' Each value gets its own args object, so handlers still
+                                        ' queued through BeginInvoke keep their own value.
+                                        _TraceData = New TraceEventArgs
                                         _TraceData.Result = DataRow
                                         ' Ticks count 100 ns, so dividing by 10000 gives
                                         ' milliseconds since the previous trace value, or since

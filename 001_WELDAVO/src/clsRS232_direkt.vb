@@ -82,7 +82,9 @@ Public Class clsRS232_direkt
     Public Function SchnittstelleÖffnen(COM As String) As Boolean
 
         Try
-            ' A fresh port is created because SchnittstelleSchließen disposes the old one.
+            ' A fresh port is created because SchnittstelleSchließen disposes the old one; a port
+            ' still open is released first.
+            SerialPort1.Dispose()
             SerialPort1 = New System.IO.Ports.SerialPort
             SerialPort1.PortName = COM
             SerialPort1.ReadTimeout = 200
