@@ -11,8 +11,16 @@ Public Class PumpDataTests
     Public Sub WrittenFileReadsBackToTheSamePumps()
         Dim original As New clsPumpenListe
         Assert.True(original.Initialisieren(Datei()))
+        original(0).WAR_Drehzahl = 2.5
         Dim pfad As String = IO.Path.GetTempFileName()
-        original.Speichern(pfad)
+        ' Saved under a culture other than the file's language (en-US).
+        Dim kultur As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            original.Speichern(pfad)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = kultur
+        End Try
 
         Dim gelesen As New clsPumpenListe
         Assert.True(gelesen.Initialisieren(pfad))
@@ -27,6 +35,17 @@ Public Class PumpDataTests
             Assert.Equal(a.GetriebeListe.Select(Function(g) g.Name & g.Bezeichnung & g.Untersetzungsformel), b.GetriebeListe.Select(Function(g) g.Name & g.Bezeichnung & g.Untersetzungsformel))
             Assert.Equal(a.EncoderListe.Select(Function(g) g.Name & g.Bezeichnung & g.Inkremente), b.EncoderListe.Select(Function(g) g.Name & g.Bezeichnung & g.Inkremente))
         Next
+        IO.File.Delete(pfad)
+    End Sub
+
+    <Fact>
+    Public Sub FileWithAPumpLackingAValueIsRefused()
+        Dim doc As New Xml.XmlDocument
+        doc.Load(Datei())
+        doc("Pumpen")("Pumpe").RemoveChild(doc("Pumpen")("Pumpe")("Typ"))
+        Dim pfad As String = IO.Path.GetTempFileName()
+        doc.Save(pfad)
+        Assert.False(New clsPumpenListe().Initialisieren(pfad))
         IO.File.Delete(pfad)
     End Sub
 

@@ -87,9 +87,10 @@ Public Class clsPumpenListe
         Dim pumpenknoten As Xml.XmlNode
         Dim parameterknoten As Xml.XmlNode
 
-        ' Items are cleared before the file is opened, so a failed load leaves an empty or partly
-        ' filled list rather than the previous one.
+        ' Items and selection are cleared before the file is opened, so a failed load leaves an
+        ' empty or partly filled list rather than the previous one.
         Clear()
+        _selectedindex = -1
 
         On Error GoTo Fehler
 
@@ -100,10 +101,8 @@ Public Class clsPumpenListe
         ' untouched.
         If doc.Item("Pumpen") Is Nothing Then Return False
 
-        ' From here on, a missing element or attribute or an unconvertible value skips only the
-        ' failing statement. The pump is still added with the values read so far, the method still
-        ' returns True, and a missing Version keeps the previous _version.
-        On Error Resume Next
+        ' From here on, a missing element or attribute or an unconvertible value ends the load:
+        ' the pump read so far is not added, the culture is restored and the method returns False.
 
         _version = New clsVersion(doc.Item("Pumpen").Attributes("Version").Value)
         _language = doc.Item("Pumpen").Attributes("Sprache").Value
@@ -172,13 +171,13 @@ Public Class clsPumpenListe
             Add(pumpe)
         Next
 
-        ' Restores the culture kept at the start. Because errors no longer jump away, this line is
-        ' reached even after failed reads. The early return for a missing root happens before the
-        ' switch, so nothing needs restoring there.
+        ' Restores the culture kept at the start, here and after a failed read. The early return
+        ' for a missing root happens before the switch, so nothing needs restoring there.
         My.Application.ChangeCulture(settingradix.TextInfo.CultureName)
 
         Return True
 Fehler:
+        My.Application.ChangeCulture(settingradix.TextInfo.CultureName)
         Return False
     End Function
 
@@ -192,6 +191,9 @@ Fehler:
             doc = New Xml.XmlTextWriter(xmlpfad, System.Text.Encoding.UTF8)
             doc.Formatting = Xml.Formatting.Indented
             doc.Indentation = 4
+
+            ' Decimals are written in the file's language, the culture Initialisieren reads them in.
+            Dim sprache As CultureInfo = CultureInfo.GetCultureInfoByIetfLanguageTag(_language)
 
             doc.WriteStartDocument()
 
@@ -215,14 +217,11 @@ Fehler:
                 doc.WriteAttributeString("Name", pumpe.Name)
                 doc.WriteElementString("Bezeichnung", pumpe.Bezeichnung)
                 doc.WriteElementString("Typ", pumpe.Typ)
-                doc.WriteElementString("Verdrängungsvolumen", pumpe.Verdrängungsvolumen)
+                doc.WriteElementString("Verdrängungsvolumen", pumpe.Verdrängungsvolumen.ToString(sprache))
                 doc.WriteElementString("WAR_Inkremente", pumpe.WAR_Inkremente)
-                ' Speichern does not switch culture, so these Single values are written with the
-                ' culture current at save time, while Initialisieren reads them with the culture
-                ' named by Sprache.
-                doc.WriteElementString("WAR_Drehzahl", pumpe.WAR_Drehzahl)
-                doc.WriteElementString("WAR_Beschleunigung", pumpe.WAR_Beschleunigung)
-                doc.WriteElementString("WAR_Wiederholungen", pumpe.WAR_Wiederholungen)
+                doc.WriteElementString("WAR_Drehzahl", pumpe.WAR_Drehzahl.ToString(sprache))
+                doc.WriteElementString("WAR_Beschleunigung", pumpe.WAR_Beschleunigung.ToString(sprache))
+                doc.WriteElementString("WAR_Wiederholungen", pumpe.WAR_Wiederholungen.ToString(sprache))
 
                 'Empfohlene Minimal, Standard, Maximal- und kritische Werte
                 doc.WriteStartElement("Drehzahl")
