@@ -259,6 +259,8 @@ Public Class RunModeTests
                            Assert.Equal(unter30, fall(Sub() f.TxtPause.Text = "-1"))
                            Assert.Equal(M.UnterschreitungMinAnzahl & "1.", fall(Sub() f.TxtWiederholungen.Text = "0"))
                            Assert.Equal("", fall(Sub() f.TxtWiederholungen.Text = "2.5"))
+                           Assert.Equal("", fall(Sub() f.TxtPause.Text = ""))
+                           Assert.Equal(M.UnterschreitungMinInkremente & "1.", fall(Sub() f.TxtDosierVol.Text = "viel"))
                            ' 0.0001 µl is 0.07 increments.
                            Assert.Equal(M.UnterschreitungMinInkremente & "1.", fall(Sub() f.TxtDosierVol.Text = "0.0001"))
                            Assert.Equal(M.ÜberschreitungMaxInkremente & max, fall(Sub() Stellen(f.TxtDosierVol, "2000000", f.CboUnit1, "ml")))
@@ -271,8 +273,10 @@ Public Class RunModeTests
                            Assert.Equal(M.ÜberschreitungMaxInkremente & max, rückzug("2000000"))
                            Assert.Equal(M.UnterschreitungMinInkremente & -max, rückzug("-2000000"))
 
-                           ' An endless run, after one that was not, does not look at the repetitions.
+                           ' An endless run, after one that was not, does not look at the repetitions;
+                           ' without drawback its amount is not looked at either.
                            gut()
+                           f.txtRückVol.Text = ""
                            f.Button1.PerformClick()
                            UI.WaitFor(Function() f.Button1.Enabled, "one dose")
                            f.TxtWiederholungen.Text = "0"

@@ -199,6 +199,8 @@ Partial Public Class frmMain
                     Return StatusCheckEnum.KeineVerbindung
 
             End Select
+            ' The check (Abgebrochen) or the main connection could not open the port.
+            If Not RS232.IsOpen Then Throw New IO.IOException(My.Resources.Messages.SchnittstelleÖffnen)
 
         Catch ex As Exception
             MsgBox(My.Resources.Messages.SchnittstelleÖffnen, MsgBoxStyle.Exclamation, My.Resources.Messages.Fehler)

@@ -260,8 +260,8 @@ Partial Public Class frmMain
 
     Private Function InitialisierePumpendaten() As Boolean
         Try
-            Pumpen.Initialisieren(My.Application.Info.DirectoryPath & "\" &
-                  My.Resources.Text.Datafile)
+            If Not Pumpen.Initialisieren(My.Application.Info.DirectoryPath & "\" &
+                  My.Resources.Text.Datafile) Then Return False
             ' The culture named in the data file becomes the current culture. From then on, the
             ' parsing of decimal input in StartDosierung follows it.
             My.Application.ChangeCulture(System.Globalization.CultureInfo.GetCultureInfo(Pumpen.Sprache).TextInfo.CultureName)
@@ -325,14 +325,16 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub StartDosierung()
-        ' These conversions run before the TryParse checks below. Text that cannot be converted
-        ' with the current culture raises an exception here.
-        Dim AnzahlBM As Long = TxtWiederholungen.Text
+        ' Pause and repetitions are parsed by the TryParse checks below. Amounts that cannot be
+        ' converted with the current culture count as 0 and are refused as under one increment.
+        Dim AnzahlBM As Long
 
-        Dim Dosierpause As Double = CSng(TxtPause.Text)
+        Dim Dosierpause As Double
 
-        Dim DosierMenge As Single = CSng(TxtDosierVol.Text)
-        Dim RückzugMenge As Single = CSng(txtRückVol.Text)
+        Dim DosierMenge As Single
+        Single.TryParse(TxtDosierVol.Text, DosierMenge)
+        Dim RückzugMenge As Single
+        Single.TryParse(txtRückVol.Text, RückzugMenge)
         If _
             Single.TryParse(TxtPause.Text, Dosierpause) Then
             ' The numeric value of the chosen ZeitEnum name scales the entered pause. The 30 ms

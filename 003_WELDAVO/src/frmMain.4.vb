@@ -197,7 +197,9 @@ Partial Public Class frmMain
 
     'Pumpe wird gestoppt NACHDEM timer abgelaufen ist.
     Private Sub timer_Elapsed(ByVal sender As Object, ByVal e As Timers.ElapsedEventArgs) Handles timer.Elapsed
-        timer.Stop()
+        ' A stop at this moment may already have set the field to Nothing; the run is over then.
+        If timer Is Nothing Then Exit Sub
+        DirectCast(sender, Timers.Timer).Stop()
 
         If clsDosierung.Modus = clsDosierung.EnumModus.Dosierung Then
             If My.Settings.DigitalOutput Then
@@ -238,10 +240,13 @@ Partial Public Class frmMain
         ' English is always offered as the second entry.
         sprachen.Add(AddSprache(ci.DisplayName, ci.Name, ci.IetfLanguageTag, ci.TwoLetterISOLanguageName))
 
+        ' Every subfolder named after a language offers it; other subfolders are passed over.
         For Each di As IO.DirectoryInfo In FileIO.FileSystem.GetDirectoryInfo(My.Application.Info.DirectoryPath).GetDirectories
-            ci = Globalization.CultureInfo.GetCultureInfoByIetfLanguageTag(di.Name)
-            sprachen.Add(AddSprache(ci.DisplayName, ci.Name, ci.IetfLanguageTag, ci.TwoLetterISOLanguageName))
-            Exit For
+            Try
+                ci = Globalization.CultureInfo.GetCultureInfoByIetfLanguageTag(di.Name)
+                sprachen.Add(AddSprache(ci.DisplayName, ci.Name, ci.IetfLanguageTag, ci.TwoLetterISOLanguageName))
+            Catch ex As ArgumentException
+            End Try
         Next
 
         For Each eintrag As Sprache In sprachen

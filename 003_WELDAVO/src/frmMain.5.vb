@@ -23,9 +23,9 @@ Partial Public Class frmMain
         Dim Inkremente As Double = clsParameter.GewählterEncoder.Inkremente
         Dim Kalibrierfaktor As Double = clsParameter.Kalibrierfaktor
         Dim Untersetzung As Double = clsParameter.GewähltesGetriebe.Untersetzung
-        ' Implicit Integer conversion of the text. Non-numeric input throws before any tooltip is
-        ' set.
-        Dim Drehzahl As Integer = Me.TxtDrehzahl.Text
+        ' Text that is not a whole number leaves the speed at 0.
+        Dim Drehzahl As Integer
+        Integer.TryParse(Me.TxtDrehzahl.Text, Drehzahl)
         Dim Grenze As Double = 0
 
         ' If the unit text matches no case, Grenze stays 0 and the tooltip shows 0 to 0.
@@ -79,8 +79,9 @@ Partial Public Class frmMain
         Dim Inkremente As Double = clsParameter.GewählterEncoder.Inkremente
         Dim Kalibrierfaktor As Double = clsParameter.Kalibrierfaktor
         Dim Untersetzung As Double = clsParameter.GewähltesGetriebe.Untersetzung
-        ' This conversion sits outside the Try, so an invalid speed throws from this method.
-        Dim Drehzahl As Integer = Me.TxtDrehzahl.Text
+        ' Text that is not a whole number leaves the speed at 0.
+        Dim Drehzahl As Integer
+        Integer.TryParse(Me.TxtDrehzahl.Text, Drehzahl)
         ' Starts at the raw speed, so the rpm unit and any unmatched unit keep this value.
         Dim Grenze As Double = Drehzahl
 
@@ -108,7 +109,7 @@ Partial Public Class frmMain
         ' Positive limits below 0.0001 are shown in exponent notation so they do not round to 0 in
         ' "#,##0.#".
         If (Grenze < 0.0001) And (Grenze > 0) Then
-            ToolTip1.SetToolTip(Me.TxtVolumenstrom, "Min.: " & Format(Grenze * -1, "E+") & " " & CboUnit2.Text & "; Max.: " & Format(Grenze, "E+") & " " & CboUnit2.Text)
+            ToolTip1.SetToolTip(Me.TxtVolumenstrom, "Min.: " & Format(Grenze * -1, "0.###E+0") & " " & CboUnit2.Text & "; Max.: " & Format(Grenze, "0.###E+0") & " " & CboUnit2.Text)
         Else
             If CboUnit2.Text = My.Resources.Text.DrehzahlMin Then
                 ToolTip1.SetToolTip(Me.TxtVolumenstrom, "Min.: " & Format(Grenze * -1, "#,##0") & " " & CboUnit2.Text & "; Max.: " & Format(Grenze, "#,##0") & " " & CboUnit2.Text)
@@ -149,11 +150,10 @@ Partial Public Class frmMain
 
                 Einschalten = Einschalten.NextSibling
 
-                ' CDbl parses with the current culture. Speichern writes these Doubles with the
-                ' current culture too, so the decimal separator in the file must match the culture
-                ' at load time.
-                clsParameter.Dichte = CDbl(Einschalten("Dichte").InnerText)
-                clsParameter.Kalibrierfaktor = CDbl(Einschalten("Kalibrierfaktor").InnerText)
+                ' Speichern writes these Doubles in XML's number form, whatever the culture; a
+                ' comma, from a file written under a comma-decimal culture, is read as the point.
+                clsParameter.Dichte = XmlConvert.ToDouble(Einschalten("Dichte").InnerText.Replace(",", "."))
+                clsParameter.Kalibrierfaktor = XmlConvert.ToDouble(Einschalten("Kalibrierfaktor").InnerText.Replace(",", "."))
 
                 Einschalten = Einschalten.NextSibling
 
@@ -219,9 +219,10 @@ Partial Public Class frmMain
             Exit Sub
         End If
 
+        Dim mywriter As System.Xml.XmlTextWriter = Nothing
         Try
 
-            Dim mywriter As System.Xml.XmlTextWriter = _
+            mywriter = _
                 New System.Xml.XmlTextWriter(xmlpfad, System.Text.Encoding.UTF8)
 
             mywriter.Formatting = System.Xml.Formatting.Indented
@@ -243,8 +244,8 @@ Partial Public Class frmMain
 
             '// Medium //
             mywriter.WriteStartElement("Medium")
-            mywriter.WriteElementString("Dichte", clsParameter.Dichte)
-            mywriter.WriteElementString("Kalibrierfaktor", clsParameter.Kalibrierfaktor)
+            mywriter.WriteElementString("Dichte", XmlConvert.ToString(clsParameter.Dichte))
+            mywriter.WriteElementString("Kalibrierfaktor", XmlConvert.ToString(clsParameter.Kalibrierfaktor))
             mywriter.WriteEndElement()
 
             mywriter.WriteStartElement("Einstellungen")
@@ -297,6 +298,9 @@ Partial Public Class frmMain
 
         Catch ex As Exception
             MsgBox(My.Resources.Messages.FehlerDateiSpeichern, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, My.Resources.Messages.Fehler)
+        Finally
+            ' The file is closed also when writing fails.
+            If mywriter IsNot Nothing Then mywriter.Close()
         End Try
     End Sub
 

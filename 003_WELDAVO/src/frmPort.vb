@@ -7,9 +7,8 @@ Public Class frmPort
         Next
         Try
             If clsParameter.ComPort = "" Then
-                ' FindString picks the first port whose name begins with the saved one, or -1 if
-                ' none does.
-                CboSchnittstelle.SelectedIndex = CboSchnittstelle.FindString(My.Settings.ComPort)
+                ' FindStringExact picks the port of the saved name, or -1 if none is listed.
+                CboSchnittstelle.SelectedIndex = CboSchnittstelle.FindStringExact(My.Settings.ComPort)
                 ' With no ports listed, index 0 throws and the catch leaves nothing selected.
                 If CboSchnittstelle.SelectedIndex < 0 Then CboSchnittstelle.SelectedIndex = 0 'setze Default-Device
             Else

@@ -33,8 +33,6 @@ Public Class frmPumpselect
                 txtCalibrationfactor.Focus()
                 txtCalibrationfactor.SelectAll()
                 Exit Sub
-            Else  'Variable delkarieren
-                Kalibrierfaktor = CDbl(Konvertierer(txtCalibrationfactor.Text))
             End If
 
         Catch ex As Exception
@@ -47,7 +45,7 @@ Public Class frmPumpselect
         'Prüfung ob Diche zwischen 0 und 15g/cm³ liegt
         Try
             ' Unlike the calibration factor, both limits are excluded here, so 15 is rejected.
-            ' Kalibrierfaktor is already stored when this check exits.
+            ' Both values are stored only once both are valid.
             If Convert.ToDouble(Konvertierer(txtDensity.Text)) <= 0 Or Convert.ToDouble(Konvertierer(txtDensity.Text)) >= 15 Then
                 MsgBox(My.Resources.Messages.FehlerDichte, MsgBoxStyle.Exclamation, My.Resources.Messages.Fehler)
                 txtDensity.Focus()
@@ -55,6 +53,7 @@ Public Class frmPumpselect
                 Exit Sub
             Else    'Variable delkarieren
                 Dichte = Convert.ToDouble(Konvertierer(txtDensity.Text))
+                Kalibrierfaktor = CDbl(Konvertierer(txtCalibrationfactor.Text))
             End If
 
         Catch ex As Exception
@@ -178,7 +177,9 @@ Public Class frmPumpselect
 
     Private Function Konvertierer(ByVal Text As String) As String
 
-        Return Replace(Text, ".,", CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
+        ' Both '.' and ',' become the current culture's decimal separator.
+        Dim Trennzeichen As String = CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
+        Return Replace(Replace(Text, ".", Trennzeichen), ",", Trennzeichen)
 
     End Function
 #End Region
