@@ -15,7 +15,7 @@ repo=$(cd "$(dirname "$0")/.." && pwd)
 port=${WELDAVO_PORT:-/dev/ttyUSB7}
 end=/tmp/weldavo-controller-$$
 
-dotnet build "$repo/003_WELDAVO/src/WELDAVO.vbproj" -nologo -v q
+dotnet build "$repo/WELDAVO/WELDAVO.vbproj" -nologo -v q
 dotnet build "$repo/stubs/controller/Controller.vbproj" -nologo -v q
 bash "$repo/stubs/line.sh" --build
 [ "$1" = "--build" ] && exit 0
@@ -32,5 +32,5 @@ done
 mono "$repo/stubs/bin/Controller.exe" "$end" -q <&0 &
 controller=$!
 
-cd "$repo/003_WELDAVO/src/bin/Debug/net48"
+cd "$repo/WELDAVO/bin/Debug/net48"
 MONO_IOMAP=all LD_PRELOAD="$repo/stubs/bin/ptyshim.so" mono WELDAVO.exe
