@@ -295,7 +295,7 @@ Public Class clsRS232
         Return SerialPort1.IsOpen
     End Function
     Public Function SchnittstelleÖffnen(ByVal COM As String) As Boolean
-        'SURSCHREIBUNG: Eröffnet den Port COM, initialisiert die Geräteschnittstelle
+        'BESCHREIBUNG: Eröffnet den Port COM, initialisiert die Geräteschnittstelle
         'PARAMETER:     COM : Port
         'ERGEBNIS:      Bool (erfolgreich = True)
 
@@ -326,7 +326,7 @@ Public Class clsRS232
     End Function
 
     Public Function SchnittstelleSchließen() As Boolean
-        'SURSCHREIBUNG: Serielle Schnittstelle freigeben
+        'BESCHREIBUNG: Serielle Schnittstelle freigeben
         'PARAMTER:      –
         'RÜCKGABE:      TRUE wenn erfolgreich geschlossen
 
@@ -350,7 +350,7 @@ Public Class clsRS232
     End Function
 
     Public Sub BefehlSenden(ByVal Befehl As String)
-        'SURSCHREIBUNG: Sendung eines Kommandos über die Serielle Schnittstelle
+        'BESCHREIBUNG: Sendung eines Kommandos über die Serielle Schnittstelle
 
         'PARAMTER:      Befehl : 	Kommando
         'RÜCKGABE       –
@@ -367,7 +367,7 @@ Public Class clsRS232
     End Sub
 
     Public Sub TraceAbfrageSenden(ByVal Befehl As String)
-        'SURSCHREIBUNG: Sendung einer Abfrage an die Kommunikationsschnittstelle
+        'BESCHREIBUNG: Sendung einer Abfrage an die Kommunikationsschnittstelle
 
         'PARAMTER:      Befehl :        Abfragekommando
         'RÜCKGABE       –
@@ -382,7 +382,7 @@ Public Class clsRS232
         End If
     End Sub
     Public Sub AbfrageSenden(ByVal Befehl As String)
-        'SURSCHREIBUNG: Sendung einer Abfrage an die Kommunikationsschnittstelle
+        'BESCHREIBUNG: Sendung einer Abfrage an die Kommunikationsschnittstelle
         'PARAMTER:      Befehl :        Abfragekommando
         'RÜCKGABE       –
 
@@ -402,7 +402,7 @@ Public Class clsRS232
 
 #Region "Monitoring einer Kommunikationsschnittstelle"
     Public Sub StartMonitoring()
-        'SURSCHREIBUNG: Monitoring starten
+        'BESCHREIBUNG: Monitoring starten
         'PARAMTER:      –
         'RÜCKGABE       –
 
@@ -413,7 +413,7 @@ Public Class clsRS232
     End Sub
 
     Public Sub StopMonitoring()
-        'SURSCHREIBUNG: Monitoring stoppen
+        'BESCHREIBUNG: Monitoring stoppen
         'PARAMTER:      –
         'RÜCKGABE       –
         TraceTimer.Stop()
@@ -422,7 +422,7 @@ Public Class clsRS232
     End Sub
 
     Public Sub SuspendMonitoring()
-        'SURSCHREIBUNG: Monitoring temporär stoppen
+        'BESCHREIBUNG: Monitoring temporär stoppen
         'PARAMTER:      –
         'RÜCKGABE       –
 
@@ -431,7 +431,7 @@ Public Class clsRS232
     End Sub
 
     Public Sub ResumeMonitoring()
-        'SURSCHREIBUNG: Monitoring wiederaufstarten
+        'BESCHREIBUNG: Monitoring wiederaufstarten
         'PARAMTER:      –
         'RÜCKGABE       –
 
@@ -453,7 +453,7 @@ Public Class clsRS232
 #Region "Privat"
 #Region "TraceTimer"
     Private Sub TraceTimer_Elapsed(ByVal sender As System.Object, ByVal e As System.Timers.ElapsedEventArgs) Handles TraceTimer.Elapsed
-        'SURSCHREIBUNG: Läuft das Monitoring an, so wird die Datenfolge nach folgendem Zyklus 
+        'BESCHREIBUNG: Läuft das Monitoring an, so wird die Datenfolge nach folgendem Zyklus 
         '(DataTypeIndex) generiert
         '1     Trace_1 (IE 0): z.B. strom
         'z.B.   TraceParameter1 = IE 0 oder GN
@@ -561,7 +561,7 @@ Public Class clsRS232
 #End Region
 
     Private Sub SerialPort1_DataReceived(ByVal sender As Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles SerialPort1.DataReceived
-        'SURSCHREIBUNG: Serial Data received event: will be handled in a separate thread!!
+        'BESCHREIBUNG: Serial Data received event: will be handled in a separate thread!!
 
         'PARAMETER:     –
         'ERGEBNIS:      –
@@ -691,7 +691,7 @@ Public Class clsRS232
 #Region "TimeoutTimer"
     Private Sub TimeoutTimer_Elapsed(ByVal sender As System.Object, ByVal e As System.Timers.ElapsedEventArgs) Handles TimeoutTimer.Elapsed
 
-        'SURSCHREIBUNG: der TimeoutTimer terminiert die Antwort auf einen Monitoring-Befehl
+        'BESCHREIBUNG: der TimeoutTimer terminiert die Antwort auf einen Monitoring-Befehl
         'PARAMTER:      -
         'RÜCKGABE       -
 
@@ -722,7 +722,7 @@ Public Class clsRS232
     ''' </summary>
     Private Function SetConnectionStatus(ByVal status As ConnectionStatusEventArgs.ConnectionStatusEnum) As Boolean
 
-        'SURSCHREIBUNG: der ConnectionStatus wird abgeglichen 
+        'BESCHREIBUNG: der ConnectionStatus wird abgeglichen 
         'PARAMTER:      -
         'RÜCKGABE       -
 

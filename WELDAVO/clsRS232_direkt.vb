@@ -138,7 +138,7 @@ Public Class clsRS232_direkt
                 ' Unsolicited "p" or "v" lines can arrive ahead of a reply; each raises
                 ' PositionReached, and reading continues until a line that is neither.
                 Do
-1:                  Puffer = SerialPort1.ReadLine
+                    Puffer = SerialPort1.ReadLine
                     If Puffer.ToLower = "p" Then
                         ' Each notification gets its own args object, so handlers still queued
                         ' through BeginInvoke keep their own status when a later notification
