@@ -516,12 +516,11 @@ Friend Class clsWerteKonverter
     Public Overloads Overrides Function ConvertFrom(ByVal context As ITypeDescriptorContext, ByVal culture As System.Globalization.CultureInfo, ByVal value As Object) As Object
         If TypeOf value Is String Then
             Try
-                Dim s As String = CStr(value)
                 ' Only the exact separator "; " is recognised, as ConvertTo writes it. "10; 50;
                 ' 100; 120" gives Minimal 10, Standard 50, Maximal 100 and Kritisch 120. Parts
                 ' after the fourth are ignored, and fewer parts or a non-number end in the
                 ' ArgumentException below.
-                Dim v As String() = Split(s, "; ")
+                Dim v As String() = Split(value, "; ")
                 If Not IsNothing(v) Then
                     Dim r As New clsWerte
                     If Not IsNothing(v(0)) Then

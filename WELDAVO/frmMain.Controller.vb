@@ -123,8 +123,6 @@ Partial Public Class frmMain
         ' 2·√(10/100)·1000 ≈ 632 ms. The text fields are converted implicitly and non-numeric
         ' input throws here uncaught. An acceleration of 0 makes the rounded result Infinity,
         ' which overflows on conversion to Long.
-        Dim Verdrängung As Double = clsParameter.GewähltePumpe.Verdrängungsvolumen
-        Dim Dichte As Double = clsParameter.Dichte
         Dim Puls As Double = clsParameter.GewählterEncoder.Inkremente
         Dim Kalibrierfaktor As Double = clsParameter.Kalibrierfaktor
         Dim Untersetzung As Double = clsParameter.GewähltesGetriebe.Untersetzung
@@ -257,7 +255,7 @@ Partial Public Class frmMain
 
     Private Sub RS232_ConnectionStatusChanged(ByVal sender As Object, ByVal e As clsRS232.ConnectionStatusEventArgs) Handles RS232.ConnectionStatusChanged
         Select Case e.ConnectionStatus
-            Case 1 'verbunden
+            Case clsRS232.ConnectionStatusEventArgs.ConnectionStatusEnum.Connected 'verbunden
                 ToolStripStatusLabel2.Text = My.Resources.Text.Verbunden
                 ToolStripStatusLabel2.Image = My.Resources.green
 
@@ -320,7 +318,7 @@ Partial Public Class frmMain
     ''' Bei der Positionserreichung wird überprüft, wie oft die Position erreicht wurde und ob eine Endlosdosierung läuft.
     ''' </summary>
     Private Sub RS232_PositionReached(ByVal sender As Object, ByVal e As clsRS232.PositionStatusEventArgs) Handles RS232.PositionReached
-        If e.PositionStatus = 1 Then
+        If e.PositionStatus = clsRS232.PositionStatusEventArgs.PositionStatusEnum.P Then
             ' Position erreicht
             If clsDosierung.RückzugAktiv Then
                 ' Rückzugwert (automatisch oder invertiert) erreicht
@@ -385,7 +383,7 @@ Partial Public Class frmMain
                 End If
             End If
 
-        ElseIf e.PositionStatus = 4 Then
+        ElseIf e.PositionStatus = clsRS232.PositionStatusEventArgs.PositionStatusEnum.T Then
             ' Beschleunigungs-Verzögerungsrampe erreicht
             ' jetzt Stopp-Event aufheben
             RS232.StartMonitoring()

@@ -273,11 +273,11 @@ Partial Public Class frmMain
         End Try
     End Function
 
-    Private Sub ChkEndless_CheckedChanged(sender As Object, e As EventArgs) Handles ChkEndlos1.CheckedChanged
+    Private Sub ChkEndlos1_CheckedChanged(sender As Object, e As EventArgs) Handles ChkEndlos1.CheckedChanged
         TxtWiederholungen.Enabled = Not ChkEndlos1.Checked
     End Sub
 
-    Private Sub ChkEndless2_CheckedChanged(sender As Object, e As EventArgs) Handles ChkEndlos2.CheckedChanged
+    Private Sub ChkEndlos2_CheckedChanged(sender As Object, e As EventArgs) Handles ChkEndlos2.CheckedChanged
         TxtDauer.Enabled = Not ChkEndlos2.Checked
         CboZeiteinheiten2.Enabled = Not ChkEndlos2.Checked
     End Sub
@@ -327,7 +327,7 @@ Partial Public Class frmMain
     Private Sub StartDosierung()
         ' Pause and repetitions are parsed by the TryParse checks below. Amounts that cannot be
         ' converted with the current culture count as 0 and are refused as under one increment.
-        Dim AnzahlBM As Long
+        Dim Wiederholungen As Long
 
         Dim Dosierpause As Double
 
@@ -378,7 +378,7 @@ Partial Public Class frmMain
         clsDosierung.Endlos = ChkEndlos1.Checked
         If Not clsDosierung.Endlos Then
             If _
-                Integer.TryParse(TxtWiederholungen.Text, AnzahlBM) Then
+                Integer.TryParse(TxtWiederholungen.Text, Wiederholungen) Then
                 If CInt(TxtWiederholungen.Text) > Integer.MaxValue Then
                     IsStarted = False
                     MsgBox(My.Resources.Messages.ÜberschreitungMaxAnzahl & Integer.MaxValue & ".",

@@ -524,7 +524,7 @@ Partial Public Class frmMain
         TableLayoutPanel2.Top = Me.Height - TableLayoutPanel2.Height - 163
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chkDigitalOutput.CheckedChanged
+    Private Sub chkDigitalOutput_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chkDigitalOutput.CheckedChanged
         ' During a run the checkbox change is not sent or stored. Button1_Click reads the checkbox
         ' again at the next start.
         If Not IsStarted Then

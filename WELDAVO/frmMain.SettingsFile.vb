@@ -23,9 +23,6 @@ Partial Public Class frmMain
         Dim Inkremente As Double = clsParameter.GewählterEncoder.Inkremente
         Dim Kalibrierfaktor As Double = clsParameter.Kalibrierfaktor
         Dim Untersetzung As Double = clsParameter.GewähltesGetriebe.Untersetzung
-        ' Text that is not a whole number leaves the speed at 0.
-        Dim Drehzahl As Integer
-        Integer.TryParse(Me.TxtDrehzahl.Text, Drehzahl)
         Dim Grenze As Double = 0
 
         ' If the unit text matches no case, Grenze stays 0 and the tooltip shows 0 to 0.
@@ -123,9 +120,8 @@ Partial Public Class frmMain
         Dim FileReader As XmlDocument = New XmlDocument
         ' With no resolver, DTDs and external entities in the loaded file are not fetched.
         FileReader.XmlResolver = Nothing
-        Dim Einschalten As XmlNode
-        Dim res As DialogResult = OpenFileDialog1.ShowDialog()
-        Select Case res
+        Dim Abschnitt As XmlNode
+        Select Case OpenFileDialog1.ShowDialog()
             Case System.Windows.Forms.DialogResult.OK
                 ' A missing or malformed file throws here, and the exception is not caught in this
                 ' function.
@@ -139,63 +135,63 @@ Partial Public Class frmMain
                 ' Sections are read by position, not by name: Pumpe, Medium, Einstellungen,
                 ' Dosierung, Förderung, Motor. This is the order Speichern writes them in. Any
                 ' extra or reordered node before a section shifts every later lookup.
-                Einschalten = FileReader("mzr-Datei").FirstChild
+                Abschnitt = FileReader("mzr-Datei").FirstChild
 
-                Pumpen.SelectedIndex = Pumpen.IndexOf(Pumpen.ElementVonName(Einschalten("Name").InnerText))
+                Pumpen.SelectedIndex = Pumpen.IndexOf(Pumpen.ElementVonName(Abschnitt("Name").InnerText))
                 ' The pump must be selected before the encoder and gear indices are set, because
                 ' those indices refer to the lists of the selected pump.
                 clsParameter.GewähltePumpe = Pumpen.SelectedItem
-                clsParameter.GewähltePumpe.EncoderListe.SelectedIndex = CInt(Einschalten("Encoder").InnerText)
-                clsParameter.GewähltePumpe.GetriebeListe.SelectedIndex = CInt(Einschalten("Getriebe").InnerText)
+                clsParameter.GewähltePumpe.EncoderListe.SelectedIndex = CInt(Abschnitt("Encoder").InnerText)
+                clsParameter.GewähltePumpe.GetriebeListe.SelectedIndex = CInt(Abschnitt("Getriebe").InnerText)
 
-                Einschalten = Einschalten.NextSibling
+                Abschnitt = Abschnitt.NextSibling
 
                 ' Speichern writes these Doubles in XML's number form, whatever the culture; a
                 ' comma, from a file written under a comma-decimal culture, is read as the point.
-                clsParameter.Dichte = XmlConvert.ToDouble(Einschalten("Dichte").InnerText.Replace(",", "."))
-                clsParameter.Kalibrierfaktor = XmlConvert.ToDouble(Einschalten("Kalibrierfaktor").InnerText.Replace(",", "."))
+                clsParameter.Dichte = XmlConvert.ToDouble(Abschnitt("Dichte").InnerText.Replace(",", "."))
+                clsParameter.Kalibrierfaktor = XmlConvert.ToDouble(Abschnitt("Kalibrierfaktor").InnerText.Replace(",", "."))
 
-                Einschalten = Einschalten.NextSibling
+                Abschnitt = Abschnitt.NextSibling
 
-                clsParameter.ComPort = Einschalten("COM-Port").InnerText
-                chkDigitalOutput.Checked = Einschalten("Digitalausgang").InnerText
-                clsParameter.ShowExtendedSettings = Einschalten("ErweiterteEinstellungen").InnerText
+                clsParameter.ComPort = Abschnitt("COM-Port").InnerText
+                chkDigitalOutput.Checked = Abschnitt("Digitalausgang").InnerText
+                clsParameter.ShowExtendedSettings = Abschnitt("ErweiterteEinstellungen").InnerText
 
                 ' The stored Modus picks the toolbar button by name. If no item has that name,
                 ' Find returns an empty array and (0) throws.
-                ToolStripButton1_Click(ToolStrip1.Items.Find("ToolstripButton" & Einschalten("Modus").InnerText, False)(0), New EventArgs)
+                ToolStripButton1_Click(ToolStrip1.Items.Find("ToolstripButton" & Abschnitt("Modus").InnerText, False)(0), New EventArgs)
 
-                Einschalten = Einschalten.NextSibling
+                Abschnitt = Abschnitt.NextSibling
 
-                TxtDosierVol.Text = Einschalten("Menge").InnerText
-                CboUnit1.SelectedIndex = CInt(Einschalten("EinheitMenge").InnerText)
-                TxtPause.Text = Einschalten("Pause").InnerText
-                CboZeiteinheiten1.SelectedIndex = CInt(Einschalten("EinheitPause").InnerText)
-                TxtWiederholungen.Text = Einschalten("AnzahlDosierungen").InnerText
+                TxtDosierVol.Text = Abschnitt("Menge").InnerText
+                CboUnit1.SelectedIndex = CInt(Abschnitt("EinheitMenge").InnerText)
+                TxtPause.Text = Abschnitt("Pause").InnerText
+                CboZeiteinheiten1.SelectedIndex = CInt(Abschnitt("EinheitPause").InnerText)
+                TxtWiederholungen.Text = Abschnitt("AnzahlDosierungen").InnerText
                 ' The text is "True" or "False", as written from the Checked properties in
                 ' Speichern.
-                ChkEndlos1.Checked = Einschalten("Endlos").InnerText
-                chkDrawBack.Checked = Einschalten("Rückzug").InnerText
-                CboUnit3.SelectedIndex = CInt(Einschalten("RückzugEinheit").InnerText)
-                txtRückVol.Text = Einschalten("RückzugMenge").InnerText
+                ChkEndlos1.Checked = Abschnitt("Endlos").InnerText
+                chkDrawBack.Checked = Abschnitt("Rückzug").InnerText
+                CboUnit3.SelectedIndex = CInt(Abschnitt("RückzugEinheit").InnerText)
+                txtRückVol.Text = Abschnitt("RückzugMenge").InnerText
 
-                Einschalten = Einschalten.NextSibling
+                Abschnitt = Abschnitt.NextSibling
 
-                TxtVolumenstrom.Text = Einschalten("Volumenstrom").InnerText
-                CboUnit2.SelectedIndex = CInt(Einschalten("EinheitVolumenstrom").InnerText)
-                TxtDauer.Text = Einschalten("Dauer").InnerText
-                CboZeiteinheiten2.SelectedIndex = CInt(Einschalten("EinheitDauer").InnerText)
-                ChkPotentiometer.Checked = Einschalten("Potentiometer").InnerText
-                ChkEndlos2.Checked = Einschalten("Endlos").InnerText
+                TxtVolumenstrom.Text = Abschnitt("Volumenstrom").InnerText
+                CboUnit2.SelectedIndex = CInt(Abschnitt("EinheitVolumenstrom").InnerText)
+                TxtDauer.Text = Abschnitt("Dauer").InnerText
+                CboZeiteinheiten2.SelectedIndex = CInt(Abschnitt("EinheitDauer").InnerText)
+                ChkPotentiometer.Checked = Abschnitt("Potentiometer").InnerText
+                ChkEndlos2.Checked = Abschnitt("Endlos").InnerText
 
-                Einschalten = Einschalten.NextSibling
+                Abschnitt = Abschnitt.NextSibling
 
                 SetzeParameter()
 
-                TxtDrehzahl.Text = Einschalten("SP").InnerText
-                TxtBeschleunigung.Text = Einschalten("AC").InnerText
-                TxtDauerstrom.Text = Einschalten("LCC").InnerText
-                TxtSpitzenstrom.Text = Einschalten("LPC").InnerText
+                TxtDrehzahl.Text = Abschnitt("SP").InnerText
+                TxtBeschleunigung.Text = Abschnitt("AC").InnerText
+                TxtDauerstrom.Text = Abschnitt("LCC").InnerText
+                TxtSpitzenstrom.Text = Abschnitt("LPC").InnerText
 
                 Me.Text = My.Resources.Text.Titel & " - [" & FileIO.FileSystem.GetFileInfo(FileName).Name & "]"
 
@@ -357,10 +353,10 @@ Partial Public Class frmMain
             If ci.IsNeutralCulture Then
                 Dim AlleSprachen() As CultureInfo = CultureInfo.GetCultures(CultureTypes.SpecificCultures)
 
-                For Each cfol As CultureInfo In AlleSprachen
+                For Each kultur As CultureInfo In AlleSprachen
                     ' This match only succeeds when the stored tag is a bare two-letter code.
-                    If cfol.TwoLetterISOLanguageName = ci.IetfLanguageTag Then
-                        My.Application.ChangeCulture(cfol.IetfLanguageTag)
+                    If kultur.TwoLetterISOLanguageName = ci.IetfLanguageTag Then
+                        My.Application.ChangeCulture(kultur.IetfLanguageTag)
                         Exit For
                     End If
                 Next
@@ -410,10 +406,10 @@ Partial Public Class frmMain
             RS232.BefehlSenden("V0")
             ' The controller gets the pump's standard values here, not the values in the motor
             ' text boxes.
-            RS232.BefehlSenden("SP" & CStr(clsParameter.GewähltePumpe.Drehzahl.Standard))
-            RS232.BefehlSenden("AC" & CStr(clsParameter.GewähltePumpe.Beschleunigung.Standard))
-            RS232.BefehlSenden("LCC" & CStr(clsParameter.GewähltePumpe.Dauerstrom.Standard))
-            RS232.BefehlSenden("LPC" & CStr(clsParameter.GewähltePumpe.Spitzenstrom.Standard))
+            RS232.BefehlSenden("SP" & clsParameter.GewähltePumpe.Drehzahl.Standard)
+            RS232.BefehlSenden("AC" & clsParameter.GewähltePumpe.Beschleunigung.Standard)
+            RS232.BefehlSenden("LCC" & clsParameter.GewähltePumpe.Dauerstrom.Standard)
+            RS232.BefehlSenden("LPC" & clsParameter.GewähltePumpe.Spitzenstrom.Standard)
         End If
     End Sub
 

@@ -187,7 +187,7 @@ Public Class frmMaintenance
         Try
             ' The header is hidden, so the single column is sized to the whole client width; the
             ' Catch covers a missing column.
-            ListView1.Columns(0).Width = Int(ListView1.ClientSize.Width)
+            ListView1.Columns(0).Width = ListView1.ClientSize.Width
         Catch ex As Exception
 
         End Try

@@ -1,5 +1,5 @@
 Public Class frmPort
-    Private Sub Form3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPort_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = My.Resources.Text.Titel
         CboSchnittstelle.Items.Clear()
         For intL = 0 To IO.Ports.SerialPort.GetPortNames.Length - 1

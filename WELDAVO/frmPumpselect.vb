@@ -12,7 +12,7 @@ Public Class frmPumpselect
 
 #Region "Presettings"
     ''' <summary>
-    ''' Needs cboPumpType already filled. Index 0 fires CboPumpenTyp_SelectedIndexChanged, which
+    ''' Needs cboPumpType already filled. Index 0 fires cboPumpType_SelectedIndexChanged, which
     ''' fills the other two lists.
     ''' </summary>
     Friend Sub PumpenPreset()
@@ -69,7 +69,7 @@ Public Class frmPumpselect
         Pumpen.SelectedItem.EncoderListe.SelectedIndex = cboEncoder.SelectedIndex
         Pumpen.SelectedItem.GetriebeListe.SelectedIndex = cboGearset.SelectedIndex
 
-        GewähltePumpe = DirectCast(Pumpen.SelectedItem.DeepClone, clsPumpe)
+        GewähltePumpe = Pumpen.SelectedItem.DeepClone
         GewähltePumpe.EncoderListe.SelectedIndex = cboEncoder.SelectedIndex
         GewähltePumpe.GetriebeListe.SelectedIndex = cboGearset.SelectedIndex
 
@@ -78,7 +78,7 @@ Public Class frmPumpselect
         Me.Close()
     End Sub
 
-    Private Sub BtnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.DialogResult = DialogResult.Cancel
         Me.Close()
 
@@ -87,7 +87,7 @@ Public Class frmPumpselect
 
 #End Region
 #Region "Form Elemente laden"
-    Private Sub Pumpenparameter_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPumpselect_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Text = My.Resources.Text.Titel
 
         'Texte setzen
@@ -116,8 +116,8 @@ Public Class frmPumpselect
             txtDensity.Text = CStr(Dichte)
             txtCalibrationfactor.Text = CStr(Kalibrierfaktor)
         Catch ex As Exception
-            txtDensity.Text = CStr(1)
-            txtCalibrationfactor.Text = CStr(1)
+            txtDensity.Text = "1"
+            txtCalibrationfactor.Text = "1"
         End Try
 
     End Sub
@@ -127,7 +127,7 @@ Public Class frmPumpselect
     ''' <summary>
     ''' Every pump needs at least one gearset and one encoder, otherwise SelectedIndex = 0 throws.
     ''' </summary>
-    Private Sub CboPumpenTyp_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboPumpType.SelectedIndexChanged    'Setzen der Preset Werte. Wenn die Pumpe gewechselt wird lädt er per Event die neuen Werte in die Listen
+    Private Sub cboPumpType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboPumpType.SelectedIndexChanged    'Setzen der Preset Werte. Wenn die Pumpe gewechselt wird lädt er per Event die neuen Werte in die Listen
         cboGearset.Items.Clear()
         cboEncoder.Items.Clear()
 
@@ -156,7 +156,7 @@ Public Class frmPumpselect
     ''' Neither Validating handler sets e.Cancel, so focus can always leave the box. btnOK_Click
     ''' checks the range again.
     ''' </summary>
-    Private Sub TxtDichte_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtDensity.Validating
+    Private Sub txtDensity_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtDensity.Validating
         If ValidateTextBox(txtDensity) Then
             If CDbl(Konvertierer(CStr(Convert.ToDouble(txtDensity.Text)))) <= 0 Or CDbl(Konvertierer(CStr(Convert.ToDouble(txtDensity.Text)))) >= 15 Then
             Else
@@ -165,7 +165,7 @@ Public Class frmPumpselect
         End If
     End Sub
 
-    Private Sub TxtKalibfaktor_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtCalibrationfactor.Validating
+    Private Sub txtCalibrationfactor_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtCalibrationfactor.Validating
         If ValidateTextBox(txtCalibrationfactor) Then
             If Convert.ToDouble(Konvertierer(txtCalibrationfactor.Text)) <= 0 Or Convert.ToDouble(Konvertierer(txtCalibrationfactor.Text)) > 1 Then
             Else
